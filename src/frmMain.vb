@@ -193,8 +193,9 @@ Public Class frmMain
                     FileClose(FileNumber)
 
                     Dim tmpResponse() As String = Split(InputLine, "<>")
-                    ' The thread title is the fifth "<>" field of the first line of the .dat file.
-                    cboThread.Items.Add(tmpResponse(4))
+                    ' The thread title is the fifth "<>" field of the first line of the .dat file,
+                    ' without the line's vbCrLf.
+                    cboThread.Items.Add(Replace(tmpResponse(4), vbCrLf, ""))
                     ThreadNumber += 1
                 End If
                 tmpString = Dir()

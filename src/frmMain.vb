@@ -309,17 +309,17 @@ Public Class frmMain
 
                 AboneFlg = False
 
-                If (CheckItem And -1) <> 0 Then
+                If (CheckItem And frmNgWordAbone.CheckName) <> 0 Then
                     If InStr(tmpArray(0), NgWord) <> 0 Then
                         AboneFlg = True
                     End If
                 End If
-                If (CheckItem And -1) <> 0 Then
+                If (CheckItem And frmNgWordAbone.CheckMail) <> 0 Then
                     If InStr(tmpArray(1), NgWord) <> 0 Then
                         AboneFlg = True
                     End If
                 End If
-                If (CheckItem And -1) <> 0 Then
+                If (CheckItem And frmNgWordAbone.CheckBody) <> 0 Then
                     If InStr(tmpArray(3), NgWord) <> 0 Then
                         AboneFlg = True
                     End If

@@ -45,7 +45,6 @@ Partial Class frmRangeAbone
         Me.nudStartResponse.Name = "nudStartResponse"
         Me.nudStartResponse.Size = New System.Drawing.Size(64, 19)
         Me.nudStartResponse.TabIndex = 1
-        Me.nudStartResponse.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'lblEndResponse
         '
@@ -63,7 +62,6 @@ Partial Class frmRangeAbone
         Me.nudEndResponse.Name = "nudEndResponse"
         Me.nudEndResponse.Size = New System.Drawing.Size(64, 19)
         Me.nudEndResponse.TabIndex = 3
-        Me.nudEndResponse.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'btnCancel
         '

@@ -16,6 +16,10 @@ Friend Class Giko
     Private ReadOnly Setting As String = Path.Combine(Application.StartupPath, "setting.ini")
     Private ReadOnly OldSetting As Byte()
     Private ReadOnly Answered As New List(Of Form)
+    Private Failure As Exception
+    ' A job that keeps asking (the settings dialog while no log folder is found) would hang the
+    ' run: after a minute the test host is ended, which fails the run instead.
+    Private ReadOnly Watchdog As New Threading.Timer(Sub() Environment.Exit(1), Nothing, 60000, Threading.Timeout.Infinite)
     Private WithEvents Clock As New Timer With {.Interval = 50}
 
     Public Sub New(Optional ByVal LogFolder As Boolean = True, Optional ByVal Confirm As Integer = 0)
@@ -90,7 +94,17 @@ Friend Class Giko
         If Dialog Is Nothing Then Return
         Answered.Add(Dialog)
         If Answers.Count > 0 Then
-            Answers.Dequeue()(Dialog)
+            ' Run from the window's messages, not inside Tick, so that the timer goes on answering
+            ' a window that the answer itself opens.
+            Dim Answer = Answers.Dequeue()
+            Dialog.BeginInvoke(Sub()
+                                   Try
+                                       Answer(Dialog)
+                                   Catch ex As Exception
+                                       Failure = If(Failure, ex)
+                                       Dialog.Close()
+                                   End Try
+                               End Sub)
         Else
             ' A window that no answer waits for is noted and closed, so that the test fails, not hangs.
             Messages.Add("unexpected: " & Dialog.Text & " " & MessageOf(Dialog))
@@ -99,9 +113,11 @@ Friend Class Giko
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Watchdog.Dispose()
         Clock.Stop()
         If Main IsNot Nothing Then Main.Close()
         If OldSetting Is Nothing Then File.Delete(Setting) Else File.WriteAllBytes(Setting, OldSetting)
         Directory.Delete(Install, True)
+        If Failure IsNot Nothing Then Throw New Exception("An answer to a window failed.", Failure)
     End Sub
 End Class

@@ -28,13 +28,14 @@ static size_t whole(const char *s, size_t n)
 /* Cuts s where Mono stops reading it back: one byte for each UTF-16 unit it had. */
 static void fit(char *s)
 {
-    size_t units = 0, n = strlen(s);
+    size_t units = 0, keep;
     unsigned char *p;
 
     for (p = (unsigned char *)s; *p; p++)
         if ((*p & 0xC0) != 0x80)
             units += *p >= 0xF0 ? 2 : 1;
-    memset(s + whole(s, units), 0, n - whole(s, units));
+    keep = whole(s, units);
+    memset(s + keep, 0, strlen(s) - keep);
 }
 
 /* The whole file with "\r" dropped, or NULL when it can't be read. */
@@ -241,6 +242,7 @@ int WritePrivateProfileStringA(char *section, char *key, char *value, char *file
 {
     char path[4096], *text = read_file(file, path);
     FILE *f = fopen(path, "wb");
+    int written = f != NULL;
 
     if (f) {
         write_ini(f, text ? text : "", section, key, value);
@@ -251,7 +253,7 @@ int WritePrivateProfileStringA(char *section, char *key, char *value, char *file
     fit(key);
     fit(value);
     fit(file);
-    return f != NULL;
+    return written;
 }
 
 unsigned int GetTickCount(void)

@@ -8,6 +8,11 @@
 Friend Class Giko
     Implements IDisposable
 
+    ''' <summary>What a blanked post becomes (post 1 adds the thread title).</summary>
+    Public Const Blank As String = "あぼーん<>あぼーん<>あぼーん<>あぼーん<>"
+    ''' <summary>The posts of テストスレ, 1000000001.dat on the board ニュース速報.</summary>
+    Public Shared ReadOnly Posts() As String = {"名無し<>sage<>2024/01/01<> 一番目<b>太字</b><br>&gt;&gt;1 &lt;引用&gt; <>テストスレ",
+        "太郎<>age<>2024/01/02<> 二番目 NG <>", "花子NG<>sage<>2024/01/03<> 三番目 <>", "次郎<>sage<>2024/01/04<> 四番目 <>"}
     Public ReadOnly Install As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Public ReadOnly Log As String
     Public ReadOnly Answers As New Queue(Of Action(Of Form))
@@ -29,8 +34,7 @@ Friend Class Giko
         File.WriteAllText(Path.Combine(Install, "gikoNavi.ini"), If(LogFolder, "[Folder]" & vbCrLf & "LogFolder=" & Log & vbCrLf, ""))
         File.WriteAllText(Path.Combine(Install, "config", "Board.2ch"), "[ニュース]" & vbCrLf & "ニュース速報=http://news.example/news/" & vbCrLf &
             "国際=http://news.example/world/" & vbCrLf & "[PC]" & vbCrLf & "技術=http://pc.example/tech/" & vbCrLf)
-        WriteDat("1000000001", "名無し<>sage<>2024/01/01<> 一番目<b>太字</b><br>&gt;&gt;1 &lt;引用&gt; <>テストスレ",
-            "太郎<>age<>2024/01/02<> 二番目 NG <>", "花子NG<>sage<>2024/01/03<> 三番目 <>", "次郎<>sage<>2024/01/04<> 四番目 <>")
+        WriteDat("1000000001", Posts)
         WriteDat("1000000002", "A<>m<>d<> one <>二つ目のスレ", "B<>m<>d<> two <>", "C<>m<>d<> three <>")
         File.WriteAllText(Path.Combine(Log, "2ch", "news", "Folder.idx"), "not a thread" & vbCrLf)
         WriteSetting(Install, Confirm)
@@ -45,7 +49,7 @@ Friend Class Giko
         File.WriteAllText(Dat(Number), String.Join(vbCrLf, Posts) & vbCrLf)
     End Sub
 
-    Public Sub WriteSetting(ByVal Folder As String, ByVal Confirm As Integer)
+    Private Sub WriteSetting(ByVal Folder As String, ByVal Confirm As Integer)
         File.WriteAllText(Setting, "[General]" & vbCrLf & "GikoNaviInstallFolder=" & Folder & vbCrLf & "ConfirmAbone=" & Confirm & vbCrLf)
     End Sub
 

@@ -1,8 +1,7 @@
 Public Class MainWindowTests
-    Private Const Blank As String = "あぼーん<>あぼーん<>あぼーん<>あぼーん<>"
-    Private ReadOnly Posts() As String = {"名無し<>sage<>2024/01/01<> 一番目<b>太字</b><br>&gt;&gt;1 &lt;引用&gt; <>テストスレ",
-        "太郎<>age<>2024/01/02<> 二番目 NG <>", "花子NG<>sage<>2024/01/03<> 三番目 <>", "次郎<>sage<>2024/01/04<> 四番目 <>", ""}
+    Private ReadOnly Posts() As String = Giko.Posts
 
+    ''' <summary>The lines of the .dat file: each ends with vbCrLf, so the last is empty.</summary>
     Private Function Lines(ByVal g As Giko) As String()
         Return File.ReadAllText(g.Dat()).Split({vbCrLf}, StringSplitOptions.None)
     End Function
@@ -45,7 +44,7 @@ Public Class MainWindowTests
             g.Pick("ニュース速報", "テストスレ")
             g.Main.nudResponseNumber.Value = 2
             g.Main.btnExecuteAbone.PerformClick()
-            Assert.Equal({Posts(0), Blank, Posts(2), Posts(3), ""}, Lines(g))
+            Assert.Equal({Posts(0), Giko.Blank, Posts(2), Posts(3), ""}, Lines(g))
             Assert.Equal("あぼーん", g.Main.lblName.Text)
             Assert.Empty(g.Messages)
         End Using
@@ -57,7 +56,7 @@ Public Class MainWindowTests
             g.Show()
             g.Pick("ニュース速報", "テストスレ")
             g.Main.mnuExecuteAbone.PerformClick()
-            Assert.Equal({Blank & "テストスレ", Posts(1), Posts(2), Posts(3), ""}, Lines(g))
+            Assert.Equal({Giko.Blank & "テストスレ", Posts(1), Posts(2), Posts(3), ""}, Lines(g))
         End Using
     End Sub
 
@@ -69,10 +68,10 @@ Public Class MainWindowTests
             g.Main.nudResponseNumber.Value = 4
             g.AnswerMsgBox(DialogResult.No)
             g.Main.btnExecuteAbone.PerformClick()
-            Assert.Equal(Posts, Lines(g))
+            Assert.Equal(Posts.Concat({""}), Lines(g))
             g.AnswerMsgBox(DialogResult.Yes)
             g.Main.btnExecuteAbone.PerformClick()
-            Assert.Equal({Posts(0), Posts(1), Posts(2), Blank, ""}, Lines(g))
+            Assert.Equal({Posts(0), Posts(1), Posts(2), Giko.Blank, ""}, Lines(g))
             Assert.Equal({"この操作は元に戻せません。実行しますか？", "この操作は元に戻せません。実行しますか？"}, g.Messages)
         End Using
     End Sub
@@ -84,7 +83,7 @@ Public Class MainWindowTests
             g.Pick("ニュース速報", "テストスレ")
             g.Answers.Enqueue(Sub(f) DirectCast(f, frmRangeAbone).btnCancel.PerformClick())
             g.Main.mnuRangeAbone.PerformClick()
-            Assert.Equal(Posts, Lines(g))
+            Assert.Equal(Posts.Concat({""}), Lines(g))
             g.Answers.Enqueue(Sub(f)
                                   With DirectCast(f, frmRangeAbone)
                                       .nudStartResponse.Value = 2
@@ -93,7 +92,7 @@ Public Class MainWindowTests
                                   End With
                               End Sub)
             g.Main.mnuRangeAbone.PerformClick()
-            Assert.Equal({Posts(0), Blank, Blank, Blank, ""}, Lines(g))
+            Assert.Equal({Posts(0), Giko.Blank, Giko.Blank, Giko.Blank, ""}, Lines(g))
             Assert.Empty(g.Messages)
         End Using
     End Sub

@@ -1,5 +1,4 @@
 Public Class NgWordTests
-    Private Const Blank As String = "あぼーん<>あぼーん<>あぼーん<>あぼーん<>"
 
     Private Sub NgWordAbone(ByVal g As Giko, ByVal Word As String, ByVal Name As Boolean, ByVal Mail As Boolean, ByVal Body As Boolean, Optional ByVal Confirm As Boolean = False)
         g.Answers.Enqueue(Sub(f)
@@ -21,7 +20,7 @@ Public Class NgWordTests
             g.Show()
             g.Pick("ニュース速報", "テストスレ")
             NgWordAbone(g, "番目", False, False, True, Confirm:=True)
-            Assert.Equal({Blank & "テストスレ", Blank, Blank, Blank}, File.ReadAllLines(g.Dat()))
+            Assert.Equal({Giko.Blank & "テストスレ", Giko.Blank, Giko.Blank, Giko.Blank}, File.ReadAllLines(g.Dat()))
             Assert.Single(g.Messages)
         End Using
     End Sub
@@ -31,13 +30,12 @@ Public Class NgWordTests
         Using g As New Giko
             g.Show()
             g.Pick("ニュース速報", "テストスレ")
-            Dim Before = File.ReadAllLines(g.Dat())
             NgWordAbone(g, "二番目", True, True, False)
-            Assert.Equal(Before, File.ReadAllLines(g.Dat()))
+            Assert.Equal(Giko.Posts, File.ReadAllLines(g.Dat()))
             NgWordAbone(g, "", True, True, True)
-            Assert.Equal(Before, File.ReadAllLines(g.Dat()))
+            Assert.Equal(Giko.Posts, File.ReadAllLines(g.Dat()))
             NgWordAbone(g, "NG", True, False, False)
-            Assert.Equal({Before(0), Before(1), Blank, Before(3)}, File.ReadAllLines(g.Dat()))
+            Assert.Equal({Giko.Posts(0), Giko.Posts(1), Giko.Blank, Giko.Posts(3)}, File.ReadAllLines(g.Dat()))
         End Using
     End Sub
 End Class

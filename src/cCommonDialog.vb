@@ -173,6 +173,10 @@ Public Class CCommonDialog
         Dim n As Short
         Dim nRet As Integer
 
+        ' A call hands lpstrFile and lpstrFileTitle back cut at their first null, so both are
+        ' padded with nulls to nMaxFile and nMaxFileTitle again before the dialog writes to them.
+        m_OFN.lpstrFile = Left(m_OFN.lpstrFile & New String(vbNullChar, m_OFN.nMaxFile), m_OFN.nMaxFile)
+        m_OFN.lpstrFileTitle = Left(m_OFN.lpstrFileTitle & New String(vbNullChar, m_OFN.nMaxFileTitle), m_OFN.nMaxFileTitle)
         If m_bOpen = True Then
             nRet = GetOpenFileName(m_OFN)
         Else

@@ -137,6 +137,11 @@ Public Class SettingTests
         Assert.Equal("/tmp/保存.txt", New CCommonDialog(0, False, "保存").DoModal())
         Assert.Equal("--file-selection --title 保存 --save" & vbLf, ZenityArgs())
         Zenity(Nothing)
-        Assert.Equal("", New CCommonDialog(0).DoModal())
+        Dim Dialog As New CCommonDialog(0)
+        Assert.Equal("", Dialog.DoModal())
+        ' A second call on the same dialog still hands the chooser a buffer of nMaxFile.
+        Dim LongPath As String = "/tmp/" & New String("x"c, 240)
+        Zenity(LongPath)
+        Assert.Equal(LongPath, Dialog.DoModal())
     End Sub
 End Class

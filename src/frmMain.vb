@@ -119,7 +119,7 @@ Public Class frmMain
                 Dim tmpResponse() As String = Split(ResponseList(nudResponseNumber.Value - 1), "<>")
                 Dim i As Integer
 
-                If tmpResponse.Length >= 3 Then
+                If tmpResponse.Length >= 4 Then
                     ' <br> is turned into a line break before tags are stripped, so the break is
                     ' not removed as a tag.
                     tmpResponse(3) = Replace(tmpResponse(3), "<br>", vbCrLf)
@@ -186,8 +186,9 @@ Public Class frmMain
                     InputLine = ""
                     InputLine = InputLine & InputString(FileNumber, 2)
                     ' The first read takes two characters, so there are always two characters to
-                    ' compare with vbCrLf. The line is stored with its trailing vbCrLf.
-                    Do Until Mid(InputLine, InputLine.Length - 1, 2) = vbCrLf
+                    ' compare with vbCrLf. The line is stored with its trailing vbCrLf, or ends at
+                    ' the end of the file.
+                    Do Until Mid(InputLine, InputLine.Length - 1, 2) = vbCrLf Or EOF(FileNumber)
                         InputLine = InputLine & InputString(FileNumber, 1)
                     Loop
                     FileClose(FileNumber)
@@ -236,7 +237,8 @@ Public Class frmMain
                 ReDim Preserve ResponseList(LineNumber)
                 InputLine = ""
                 InputLine = InputLine & InputString(FileNumber, 2)
-                Do Until Mid(InputLine, InputLine.Length - 1, 2) = vbCrLf
+                ' A last line without vbCrLf ends at the end of the file.
+                Do Until Mid(InputLine, InputLine.Length - 1, 2) = vbCrLf Or EOF(FileNumber)
                     InputLine = InputLine & InputString(FileNumber, 1)
                 Loop
                 ResponseList(LineNumber) = InputLine
@@ -395,7 +397,8 @@ Public Class frmMain
                     System.Windows.Forms.Application.DoEvents()
                 End If
                 ' Print adds no line break. Each entry already ends with the vbCrLf kept when it
-                ' was read, so the file keeps one post per line.
+                ' was read (a last line read without one stays so), so the file keeps one post per
+                ' line.
                 Print(FileNumber, ResponseList(i))
             Next
             FileClose(FileNumber)

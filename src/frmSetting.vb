@@ -29,9 +29,8 @@ Public Class frmSetting
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' Dir returns an empty string when no folder matches, so the dialog stays open and both
-        ' fields keep their values.
-        If Dir(txtGikoNaviInstallFolder.Text, FileAttribute.Directory) = "" Then
+        ' When no folder has this path the dialog stays open and both fields keep their values.
+        If Not System.IO.Directory.Exists(txtGikoNaviInstallFolder.Text) Then
             MsgBox("[ギコナビのインストールフォルダ] フィールドで指定されたフォルダは存在しません。" & vbNewLine & "パス名が正しいか確認してください。" _
                  , MsgBoxStyle.Exclamation, "ローカルあぼーん")
             Exit Sub

@@ -321,7 +321,7 @@ Public Class frmMain
                         AboneFlg = True
                     End If
                 End If
-                If (CheckItem And frmNgWordAbone.CheckBody) <> 0 Then
+                If (CheckItem And frmNgWordAbone.CheckBody) <> 0 AndAlso tmpArray.Length >= 4 Then
                     If InStr(tmpArray(3), NgWord) <> 0 Then
                         AboneFlg = True
                     End If

@@ -23,10 +23,10 @@ Public Class frmMain
 #End Region
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim NewDefaultPath As Integer
-        Dim NewProperty As String
-        Dim NewLong As Integer
-        Dim tmpLong As Integer
+        Dim SectionPosition As Integer
+        Dim SectionName As String
+        Dim BoardNumber As Integer
+        Dim EntryPosition As Integer
         ' Each buffer is 65536 nulls for the API to overwrite. This size must match the nSize
         ' passed in.
         Dim tmpString As String = New String(vbNullChar, 65536)
@@ -72,34 +72,34 @@ Public Class frmMain
             End While
 
             GetPrivateProfileSectionNames(tmpString, 65536, GikoNaviInstallFolder & "\config\Board.2ch")
-            NewDefaultPath = 1
-            NewLong = 0
+            SectionPosition = 1
+            BoardNumber = 0
             ' The section-name buffer holds names separated by nulls and ends with an empty name,
             ' so the loop stops at the first null found where a name should start.
-            Do Until Mid(tmpString, NewDefaultPath, 1) = vbNullChar
-                NewProperty = Mid(tmpString, NewDefaultPath, InStr(NewDefaultPath, tmpString, vbNullChar) - NewDefaultPath)
-                GetPrivateProfileSection(NewProperty, tmpLine, 65536, GikoNaviInstallFolder & "\config\Board.2ch")
-                tmpLong = 1
-                ReDim Preserve BoardList(NewLong)
+            Do Until Mid(tmpString, SectionPosition, 1) = vbNullChar
+                SectionName = Mid(tmpString, SectionPosition, InStr(SectionPosition, tmpString, vbNullChar) - SectionPosition)
+                GetPrivateProfileSection(SectionName, tmpLine, 65536, GikoNaviInstallFolder & "\config\Board.2ch")
+                EntryPosition = 1
+                ReDim Preserve BoardList(BoardNumber)
                 ' Separator rows get "=/separetor/" so that the cut at "=" below works for them as
                 ' well. In the list they show as "---------------" followed by the section name.
-                BoardList(NewLong) = "---------------" & Mid(tmpString, NewDefaultPath, InStr(NewDefaultPath, tmpString, vbNullChar) - NewDefaultPath) & "=/separetor/"
-                NewLong += 1
+                BoardList(BoardNumber) = "---------------" & Mid(tmpString, SectionPosition, InStr(SectionPosition, tmpString, vbNullChar) - SectionPosition) & "=/separetor/"
+                BoardNumber += 1
                 ' Each entry in a section is a "name=URL" string separated by nulls. The loop
                 ' stops at the empty entry that ends the section.
-                Do Until Mid(tmpLine, tmpLong, 1) = vbNullChar
-                    ReDim Preserve BoardList(NewLong)
-                    BoardList(NewLong) = Mid(tmpLine, tmpLong, InStr(tmpLong, tmpLine, vbNullChar) - tmpLong)
-                    tmpLong = InStr(tmpLong, tmpLine, vbNullChar) + 1
-                    NewLong += 1
+                Do Until Mid(tmpLine, EntryPosition, 1) = vbNullChar
+                    ReDim Preserve BoardList(BoardNumber)
+                    BoardList(BoardNumber) = Mid(tmpLine, EntryPosition, InStr(EntryPosition, tmpLine, vbNullChar) - EntryPosition)
+                    EntryPosition = InStr(EntryPosition, tmpLine, vbNullChar) + 1
+                    BoardNumber += 1
                 Loop
-                NewDefaultPath = InStr(NewDefaultPath, tmpString, vbNullChar) + 1
+                SectionPosition = InStr(SectionPosition, tmpString, vbNullChar) + 1
             Loop
 
             ' Every BoardList entry must contain "=". Only the text before it is shown in the
             ' combo box.
-            For NewLong = 0 To BoardList.Length - 1
-                cboBoard.Items.Add(Mid(BoardList(NewLong), 1, InStr(1, BoardList(NewLong), "=") - 1))
+            For BoardNumber = 0 To BoardList.Length - 1
+                cboBoard.Items.Add(Mid(BoardList(BoardNumber), 1, InStr(1, BoardList(BoardNumber), "=") - 1))
             Next
 
         Catch ex As Exception
@@ -159,14 +159,14 @@ Public Class frmMain
             cboThread.Items.Clear()
             ThreadNumber = 0
             Dim tmpDraw As Boolean = False
-            Dim tmpDrawTine As Integer = 0
+            Dim tmpDrawTime As Integer = 0
             While tmpString <> ""
                 ' Every 500 ms the status text blinks and DoEvents lets the window repaint while
-                ' files are read. tmpDrawTine starts at 0, so the first pass normally shows the
+                ' files are read. tmpDrawTime starts at 0, so the first pass normally shows the
                 ' text at once.
-                If GetTickCount() >= tmpDrawTine + 500 Then
+                If GetTickCount() >= tmpDrawTime + 500 Then
                     tmpDraw = Not tmpDraw
-                    tmpDrawTine = GetTickCount()
+                    tmpDrawTime = GetTickCount()
                     If tmpDraw = True Then
                         Me.lblBody.Text = "スレッドの名前を取得中です..."
                     Else
@@ -222,11 +222,11 @@ Public Class frmMain
             FileOpen(FileNumber, FileName, OpenMode.Input)
 
             Dim tmpDraw As Boolean = False
-            Dim tmpDrawTine As Integer = 0
+            Dim tmpDrawTime As Integer = 0
             While EOF(FileNumber) = False
-                If GetTickCount() >= tmpDrawTine + 500 Then
+                If GetTickCount() >= tmpDrawTime + 500 Then
                     tmpDraw = Not tmpDraw
-                    tmpDrawTine = GetTickCount()
+                    tmpDrawTime = GetTickCount()
                     If tmpDraw = True Then
                         Me.lblBody.Text = "スレッドの内容を取得中です..."
                     Else
@@ -384,11 +384,11 @@ Public Class frmMain
             FileOpen(FileNumber, FileName, OpenMode.Output)
 
             Dim tmpDraw As Boolean = False
-            Dim tmpDrawTine As Integer = 0
+            Dim tmpDrawTime As Integer = 0
             For i = 0 To ResponseList.Length - 1
-                If GetTickCount() >= tmpDrawTine + 500 Then
+                If GetTickCount() >= tmpDrawTime + 500 Then
                     tmpDraw = Not tmpDraw
-                    tmpDrawTine = GetTickCount()
+                    tmpDrawTime = GetTickCount()
                     If tmpDraw = True Then
                         Me.lblBody.Text = "あぼーんを適用中です..."
                     Else

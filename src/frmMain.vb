@@ -57,7 +57,7 @@ Public Class frmMain
             ' The settings dialog is shown again until a log folder is found. If gikoNavi.ini
             ' names none, the "log" folder under the install folder is used.
             While GikoNaviLogFolder = ""
-                If CStr(Dir(GikoNaviInstallFolder & "\log\", FileAttribute.Directory)) <> "" Then
+                If Dir(GikoNaviInstallFolder & "\log\", FileAttribute.Directory) <> "" Then
                     GikoNaviLogFolder = GikoNaviInstallFolder & "\log\"
                     Exit While
                 End If

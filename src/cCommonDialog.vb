@@ -19,9 +19,9 @@ Public Class CCommonDialog
     Private Const GWL_USERDATA As Integer = (-21)
     Private Const GWL_ID As Integer = (-12)
     Private Const CSIDL_DESKTOP As Integer = 0
-    Private Const BIF_CLOSE As Integer = 1
-    Private Const BIF_SHOW As Integer = 2
-    Private Const BIF_FILES As Integer = &H4000
+    Private Const BIF_RETURNONLYFSDIRS As Integer = 1
+    Private Const BIF_DONTGOBELOWDOMAIN As Integer = 2
+    Private Const BIF_BROWSEINCLUDEFILES As Integer = &H4000
 
     ''' <summary>
     ''' Values are combined with Or into OpenFileName.flags.
@@ -220,7 +220,7 @@ Public Class CCommonDialog
             .lpszTitle = "フォルダの選択"
             ' A zero root starts the tree at the desktop.
             .pidlRoot = 0
-            .ulFlags = BIF_CLOSE
+            .ulFlags = BIF_RETURNONLYFSDIRS
         End With
         ' Zero means no folder was chosen; the result is then an empty string.
         nRet = SHBrowseForFolder(uInfo)

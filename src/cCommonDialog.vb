@@ -207,10 +207,8 @@ Public Class CCommonDialog
     ''' Shows the folder browser owned by nHwnd and returns the chosen path.
     ''' </summary>
     Public Function FolderDialog(ByVal nHwnd As Integer) As String
-        Dim strReturn As String
         Dim nRet As Integer
         Dim uInfo As BROWSEINFO
-        Dim nRes As Integer
         Dim n As Short
         Dim strFolder As String
         Dim strBuffer As String
@@ -228,11 +226,10 @@ Public Class CCommonDialog
         If nRet Then
             ' The path is written into the 256-character buffer with null padding, which is cut at
             ' the first null.
-            nRes = SHGetPathFromIDList(nRet, strBuffer)
-            strReturn = strBuffer
-            n = InStr(strReturn, vbNullChar)
+            SHGetPathFromIDList(nRet, strBuffer)
+            n = InStr(strBuffer, vbNullChar)
             If n Then
-                strFolder = Left(strReturn, n - 1)
+                strFolder = Left(strBuffer, n - 1)
             End If
         Else
             strFolder = ""
